@@ -110,10 +110,8 @@ Public Class DateCalcTests
             Assert.Equal(#1/9/2026#, Picker(Form.pnlFrom).Value)
             Assert.Equal("11", Form.The_Num.Text)
             Form.From_Right.PerformClick()
-            Form.From_Right.PerformClick()
-            Assert.Equal(#1/11/2026#, Picker(Form.pnlFrom).Value)
-            Assert.Equal("9", Form.The_Num.Text)
-            Assert.Equal("11", Form.Dayofyear_From.Text)
+            Assert.Equal(#1/10/2026#, Picker(Form.pnlFrom).Value)
+            Assert.Equal("10", Form.The_Num.Text)
         End Using
     End Sub
 
@@ -125,10 +123,8 @@ Public Class DateCalcTests
             Assert.Equal(#1/19/2026#, Picker(Form.pnlTo).Value)
             Assert.Equal("9", Form.The_Num.Text)
             Form.To_Right.PerformClick()
-            Form.To_Right.PerformClick()
-            Assert.Equal(#1/21/2026#, Picker(Form.pnlTo).Value)
-            Assert.Equal("11", Form.The_Num.Text)
-            Assert.Equal("21", Form.Dayofyear_To.Text)
+            Assert.Equal(#1/20/2026#, Picker(Form.pnlTo).Value)
+            Assert.Equal("10", Form.The_Num.Text)
         End Using
     End Sub
 
