@@ -23,8 +23,8 @@ Public Class DateCalc
     Private Form_hWnd As IntPtr
 
     ''' <summary>
-    ''' Both arguments are UTF-16 char arrays. A Nothing class name matches a window of any class by
-    ''' caption alone.
+    ''' Both arguments are NUL-terminated UTF-16 char arrays. A Nothing class name matches a window of
+    ''' any class by caption alone.
     ''' </summary>
     Private Declare Function FindWindow Lib "Coredll" Alias "FindWindowW" (ByVal lpClassName() As Char, ByVal lpWindowName() As Char) As IntPtr
 
@@ -36,15 +36,16 @@ Public Class DateCalc
 
         DTPicker_SetDate(pStartDate_hWnd, Now.ToShortDateString())
         DTPicker_SetDate(pEndDate_hWnd, Now.ToShortDateString())
-        ' Weekday numbers Sunday as 1. True asks for the abbreviated weekday name.
-        Dayofweek_From.Text = WeekdayName(Weekday(getDTP_Time(pStartDate_hWnd)), True)
-        Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True)
+        ' Weekday numbers Sunday as 1, and so must WeekdayName. True asks for the abbreviated name.
+        Dayofweek_From.Text = WeekdayName(Weekday(getDTP_Time(pStartDate_hWnd)), True, FirstDayOfWeek.Sunday)
+        Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True, FirstDayOfWeek.Sunday)
         Dayofyear_From.Text = DatePart("y", getDTP_Time(pStartDate_hWnd))
         Dayofyear_To.Text = DatePart("y", getDTP_Time(pEndDate_hWnd))
         ' "ww" uses the defaults: weeks start Sunday, and the week holding January 1 is week 1.
         Weekofyear_From.Text = DatePart("ww", getDTP_Time(pStartDate_hWnd))
         Weekofyear_To.Text = DatePart("ww", getDTP_Time(pEndDate_hWnd))
-        The_Num.Text = DateDiff("d", getDTP_Time(pStartDate_hWnd), getDTP_Time(pEndDate_hWnd))
+        ' Inclusive when both dates count, as in Calc, so the TextChanged handler keeps To on today.
+        The_Num.Text = DateDiff("d", getDTP_Time(pStartDate_hWnd), DateAdd("d", IIf(BothClick, 1, 0), getDTP_Time(pEndDate_hWnd)))
 
         On Error GoTo 0
 
@@ -162,10 +163,10 @@ Public Class DateCalc
         Else
             The_Num.Text = DateDiff("d", getDTP_Time(pStartDate_hWnd), getDTP_Time(pEndDate_hWnd))
         End If
-        Dayofweek_From.Text = WeekdayName(Weekday(getDTP_Time(pStartDate_hWnd)), True)
+        Dayofweek_From.Text = WeekdayName(Weekday(getDTP_Time(pStartDate_hWnd)), True, FirstDayOfWeek.Sunday)
         Dayofyear_From.Text = DatePart("y", getDTP_Time(pStartDate_hWnd))
         Weekofyear_From.Text = DatePart("ww", getDTP_Time(pStartDate_hWnd))
-        Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True)
+        Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True, FirstDayOfWeek.Sunday)
         Dayofyear_To.Text = DatePart("y", getDTP_Time(pEndDate_hWnd))
         Weekofyear_To.Text = DatePart("ww", getDTP_Time(pEndDate_hWnd))
         The_Weeks.Text = Int(CDbl(The_Num.Text) / 7)
@@ -178,6 +179,9 @@ Public Class DateCalc
 
         Dim LenThe_Num As Integer = Len(The_Num.Text)
 
+        ' A count too large for a date leaves the end date alone.
+        On Error Resume Next
+
         ' Empty or non-numeric text, such as a lone "-" while typing, leaves the end date alone.
         If InDateCalc = True And LenThe_Num <> 0 And IsNumeric(The_Num.Text) Then
 
@@ -185,7 +189,7 @@ Public Class DateCalc
                 DTPicker_SetDate(pEndDate_hWnd, _
                     DateAdd("d", CInt(The_Num.Text), getDTP_Time(pStartDate_hWnd)))
 
-                Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True)
+                Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True, FirstDayOfWeek.Sunday)
                 Dayofyear_To.Text = DatePart("y", getDTP_Time(pEndDate_hWnd))
                 Weekofyear_To.Text = DatePart("ww", getDTP_Time(pEndDate_hWnd))
 
@@ -196,11 +200,11 @@ Public Class DateCalc
                 DTPicker_SetDate(pEndDate_hWnd, _
                     DateAdd("d", CInt(The_Num.Text) - 1, getDTP_Time(pStartDate_hWnd)))
 
-                Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True)
+                Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True, FirstDayOfWeek.Sunday)
                 Dayofyear_To.Text = DatePart("y", getDTP_Time(pEndDate_hWnd))
                 Weekofyear_To.Text = DatePart("ww", getDTP_Time(pEndDate_hWnd))
 
-                The_Weeks.Text = Int((CDbl(The_Num.Text) - 1) / 7)
+                The_Weeks.Text = Int(CDbl(The_Num.Text) / 7)
             End If
         End If
     End Sub
@@ -220,7 +224,7 @@ Public Class DateCalc
         ' FindWindow looks the form up by caption, so this must replace the designer's "Form1"
         ' before the call.
         Me.Text = "DateCalc"
-        Form_hWnd = FindWindow(Nothing, Me.Text.ToCharArray())
+        Form_hWnd = FindWindow(Nothing, (Me.Text & vbNullChar).ToCharArray())
 
         pStartDate_hWnd = Load_DTPicker(Form_hWnd, pnlFrom.Text, pnlFrom.Size.Width, _
                                                 pnlFrom.Size.Height)
@@ -241,8 +245,8 @@ Public Class DateCalc
             DTPicker_SetDate(pEndDate_hWnd, Now.ToShortDateString())
         End If
 
-        Dayofweek_From.Text = WeekdayName(Weekday(getDTP_Time(pStartDate_hWnd)), True)
-        Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True)
+        Dayofweek_From.Text = WeekdayName(Weekday(getDTP_Time(pStartDate_hWnd)), True, FirstDayOfWeek.Sunday)
+        Dayofweek_To.Text = WeekdayName(Weekday(getDTP_Time(pEndDate_hWnd)), True, FirstDayOfWeek.Sunday)
         Dayofyear_From.Text = DatePart("y", getDTP_Time(pStartDate_hWnd))
         Dayofyear_To.Text = DatePart("y", getDTP_Time(pEndDate_hWnd))
         Weekofyear_From.Text = DatePart("ww", getDTP_Time(pStartDate_hWnd))

@@ -5,8 +5,8 @@
  *
  * FindWindowW(class name, window name) returns the window handle of the open Windows Forms form
  * whose caption is the window name, or 0 when there is none. The class name is not compared:
- * a window of any class matches. Mono hands the window name over as 8-bit characters with no
- * terminating NUL, so it is compared no further than a candidate caption's length.
+ * a window of any class matches. Mono hands the window name over as 8-bit characters; it is read up
+ * to its terminating NUL, as Windows CE reads it.
  *
  * It walks the X window tree from the root on a connection of its own to $DISPLAY and asks
  * Windows Forms, through Mono's embedding API (the mono executable exports it), for
@@ -38,7 +38,7 @@ static int is_form(Window window, const char *name)
     if (!text)
         return 0;
     caption = mono_string_to_utf8(text);
-    found = strncmp(name, caption, strlen(caption)) == 0;
+    found = strcmp(name, caption) == 0;
     mono_free(caption);
     return found;
 }

@@ -91,15 +91,22 @@ Public Class DateCalcTests
 
     <Fact>
     Public Sub Calc_CountsDaysWeeksAndDescribesBothDates()
-        Using Form = Started()
-            SetDates(Form, #1/1/2026#, #1/15/2026#)
-            Form.Calc.PerformClick()
-            Assert.Equal("14", Form.The_Num.Text)
-            Assert.Equal("2", Form.The_Weeks.Text)
-            Assert.Equal({"Thu", "1", "1", "Thu", "15", "3"},
-                         {Form.Dayofweek_From.Text, Form.Dayofyear_From.Text, Form.Weekofyear_From.Text,
-                          Form.Dayofweek_To.Text, Form.Dayofyear_To.Text, Form.Weekofyear_To.Text})
-        End Using
+        ' A locale whose week starts on Monday names the same weekdays.
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Using Form = Started()
+                SetDates(Form, #1/1/2026#, #1/15/2026#)
+                Form.Calc.PerformClick()
+                Assert.Equal("14", Form.The_Num.Text)
+                Assert.Equal("2", Form.The_Weeks.Text)
+                Assert.Equal({"Thu", "1", "1", "Thu", "15", "3"},
+                             {Form.Dayofweek_From.Text, Form.Dayofyear_From.Text, Form.Weekofyear_From.Text,
+                              Form.Dayofweek_To.Text, Form.Dayofyear_To.Text, Form.Weekofyear_To.Text})
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
     End Sub
 
     <Fact>
@@ -152,6 +159,9 @@ Public Class DateCalcTests
             Assert.Equal(#1/11/2026#, Picker(Form.pnlTo).Value)
             Assert.Equal({"Sun", "11", "3", "1"},
                          {Form.Dayofweek_To.Text, Form.Dayofyear_To.Text, Form.Weekofyear_To.Text, Form.The_Weeks.Text})
+            ' A count too large for a date leaves To alone.
+            Form.The_Num.Text = "99999999999"
+            Assert.Equal(#1/11/2026#, Picker(Form.pnlTo).Value)
         End Using
     End Sub
 
@@ -162,6 +172,13 @@ Public Class DateCalcTests
             Form.Calc.PerformClick()
             Form.Reset.PerformClick()
             AssertToday(Form)
+            ' With both dates included, To stays on today too.
+            Dim Clicker As New User
+            Clicker.ClickOn(Form.Both_Dates)
+            SetDates(Form, #1/1/2026#, #1/15/2026#)
+            Form.Reset.PerformClick()
+            Assert.Equal(Today, Picker(Form.pnlTo).Value.Date)
+            Assert.Equal("1", Form.The_Num.Text)
         End Using
     End Sub
 
