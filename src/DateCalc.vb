@@ -79,18 +79,17 @@ Public Class DateCalc
     End Sub
 
     Private Sub Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Help.Click
-        Dim stuff
-        stuff = MsgBox("Simply change the ""From"" and/or ""To"" dates or " & Chr(13) & _
+        MsgBox("Simply change the ""From"" and/or ""To"" dates or " & Chr(13) & _
                        "change the number of days in the ""# Days"" field." & Chr(13) & _
             "If you change ""From"" or ""To"" dates, you must use the ""Calc"" button." & Chr(13) & _
              "The ""Include Both Dates"" button is obvious." & Chr(13) & _
                        "The ""Reset"" button, sets both dates back to today.", MsgBoxStyle.ApplicationModal, "Help")
-        stuff = MsgBox("DoW is Day of Week," & Chr(13) & _
+        MsgBox("DoW is Day of Week," & Chr(13) & _
                        "DoY is Day of Year," & Chr(13) & _
                        "WoY is Week of Year," & Chr(13) & _
         "# Wks is number of weeks between dates," & Chr(13) & _
         " and # Days is number of days between dates.", MsgBoxStyle.ApplicationModal, "Help")
-        stuff = MsgBox("Click drop-down on either ""From"" or ""To"" dates for a pop-up" & _
+        MsgBox("Click drop-down on either ""From"" or ""To"" dates for a pop-up" & _
         " calendar to choose the date." & _
                Chr(13) & "Use arrow keys above and below ""From"" and ""To"" dates to" & _
         " increment and decrement dates by a single day." & Chr(13) & _
@@ -121,8 +120,7 @@ Public Class DateCalc
     End Sub
 
     Private Sub About_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles About.Click
-        Dim stuff
-        stuff = MsgBox("Date Calc version 1.2" & Chr(13) & Chr(13) & _
+        MsgBox("Date Calc version 1.2" & Chr(13) & Chr(13) & _
                        "IxneRex, Inc. © 2005" & Chr(13) & _
                        "All rights reserved" & Chr(13) & Chr(13) & _
                        "Email comments/suggestions to feedback@mail.example", _
