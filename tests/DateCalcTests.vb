@@ -1,6 +1,6 @@
 ''' <summary>
-''' The jobs of Date Calc, through the form as the program builds it: shown, so that OnLoad makes the
-''' pickers with the stand-in in stubs/; then the rules that the jobs rest on.
+''' What a user does with Date Calc, through the form as the program builds it: shown, so that OnLoad
+''' makes the pickers with the stand-in in stubs/; then the rules that those uses rest on.
 ''' </summary>
 Public Class DateCalcTests
 
