@@ -51,11 +51,11 @@ Public Class DateCalc
 
     End Sub
 
-    Private Sub Date_From_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Date_From.Click
+    Private Sub Date_From_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Date_From.Click
 
     End Sub
 
-    Private Sub Date_To_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Date_To.Click
+    Private Sub Date_To_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Date_To.Click
 
     End Sub
 
